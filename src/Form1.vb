@@ -73,7 +73,7 @@ Public Class Form1
         Dim lGRect As System.Drawing.Drawing2D.LinearGradientBrush
 
 
-        num = randomObject.Next(0, 3)
+        num = randomObject.Next(0, 4)
         Select Case num
 
             Case 0
@@ -284,6 +284,8 @@ Public Class Form1
         ' Timer1 uses these bounds, which are read once here and never updated on resize.
         hh = Me.ClientSize.Height
         ww = Me.ClientSize.Width
+        rn = randomObject.Next(1, 3)
+        rn1 = randomObject.Next(1, 3)
     End Sub
 
     Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
