@@ -242,6 +242,7 @@ Public Class Form1
             RemoveHandler Me.KeyDown, AddressOf Me.Form1_KeyDown
             RemoveHandler Me.MouseMove, AddressOf Me.Form1_MouseMove
             RemoveHandler Me.MouseDown, AddressOf Me.Form1_MouseDown
+            RemoveHandler Me.Click, AddressOf Me.Form1_Click
 
             With PictureBox1
                 .SizeMode = PictureBoxSizeMode.StretchImage
