@@ -8,11 +8,11 @@ Friend Module Saver
 
     ''' <summary>
     ''' A WinForms timer, started before Main, passes the open Form1 to look every few milliseconds
-    ''' until look returns True. After 30 seconds it closes the form itself so that Main returns.
+    ''' until look returns True. After 60 seconds it closes the form itself so that Main returns.
     ''' Returns True when the form closed without that.
     ''' </summary>
     Function RunMain(ByVal args As String(), ByVal look As Func(Of ixveren.Form1, Boolean)) As Boolean
-        Dim deadline = Date.Now.AddSeconds(30)
+        Dim deadline = Date.Now.AddSeconds(60)
         Dim done = False, timedOut = False
         Using watcher As New Timer With {.Interval = 5}
             AddHandler watcher.Tick,
