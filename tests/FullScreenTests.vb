@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class FullScreenTests
 
     ''' <summary>The logo may run 10 pixels past an edge, plus one step of up to 2, before it turns.</summary>

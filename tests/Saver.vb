@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Starts the saver through Module1.Main, as the program starts, and hands its open Form1 to the
 ''' test while Main runs.
