@@ -57,7 +57,9 @@ Public Class Form1
     Private Sub MaqkeBG()
         ' Drawing through CreateGraphics is not kept, so the next repaint covers it with
         ' BackColor.
-        MaqkeBG2(Me.CreateGraphics())
+        Using gr As System.Drawing.Graphics = Me.CreateGraphics()
+            MaqkeBG2(gr)
+        End Using
     End Sub
     Private Sub MaqkeBG2(ByVal gr As System.Drawing.Graphics)
 
