@@ -279,8 +279,8 @@ Public Class Form1
             bm = New System.Drawing.Bitmap(ms)
             ' Set the image control to the new bitmap    
             PictureBox1.Image = bm
-            ' close the resource stream    
-            ms.Close()
+            ' the bitmap reads from the stream while it lives, so close it when the form goes
+            AddHandler Me.Disposed, Sub() ms.Close()
         End If
 
         MaqkeBG()
