@@ -292,9 +292,7 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
-        ' Only horizontal motion is compared, so moving the pointer purely vertically leaves the
-        ' form open.
-        If Control.MousePosition.X <> exitPoint.X Then Close()
+        If Control.MousePosition <> exitPoint Then Close()
     End Sub
 
     Private Sub Form1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
