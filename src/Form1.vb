@@ -54,23 +54,21 @@ Public Class Form1
     End Function
 
 
-    Private Sub MaqkeBG()
+    Private Sub MakeBG()
         ' Drawing through CreateGraphics is not kept, so the next repaint covers it with
         ' BackColor.
         Using gr As System.Drawing.Graphics = Me.CreateGraphics()
-            MaqkeBG2(gr)
+            FillGradient(gr)
         End Using
     End Sub
-    Private Sub MaqkeBG2(ByVal gr As System.Drawing.Graphics)
+    Private Sub FillGradient(ByVal gr As System.Drawing.Graphics)
 
 
         Dim color3 As System.Drawing.Color = Me.GetColor()
         Dim color4 As System.Drawing.Color = Me.GetColor()
         ' The form has no border, so Width and Height match the client area.
-        Dim rectangle1 As New System.Drawing.Rectangle(0, 0, Width, Height)
+        Dim rectangle As New System.Drawing.Rectangle(0, 0, Width, Height)
         Dim num As Integer
-
-        Dim rectangle As System.Drawing.Rectangle = rectangle1
 
         Dim lGRect As System.Drawing.Drawing2D.LinearGradientBrush
 
@@ -283,7 +281,7 @@ Public Class Form1
             AddHandler Me.Disposed, Sub() ms.Close()
         End If
 
-        MaqkeBG()
+        MakeBG()
         ' Timer1 uses these bounds, which are read once here and never updated on resize.
         hh = Me.ClientSize.Height
         ww = Me.ClientSize.Width
@@ -347,7 +345,7 @@ Public Class Form1
         ' designer enables it, one is drawn 50 ms after start.
         Timer3.Enabled = False
         'create a new background
-        MaqkeBG()
+        MakeBG()
 
     End Sub
 
