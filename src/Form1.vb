@@ -15,10 +15,10 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Step sizes in pixels, 1 or 2 once drawn, because Next's upper bound is exclusive; rn moves Y
-    ''' and counts the side pause, and rn1 moves X and counts the top/bottom pause.
+    ''' Step sizes in pixels, 1 or 2 once drawn, because Next's upper bound is exclusive; stepY
+    ''' moves Y and counts the side pause, and stepX moves X and counts the top/bottom pause.
     ''' </summary>
-    Dim rn, rn1 As Integer
+    Dim stepY, stepX As Integer
     Private mPoint As Point
     ''' <summary>
     ''' xb True moves the logo left, and yb True moves it up.
@@ -125,8 +125,8 @@ Public Class Form1
 
         End If
         If (mPoint.X >= (ww - PictureBox1.Width + 10)) Then
-            rn = randomObject.Next(1, 3)
-            rn1 = randomObject.Next(1, 3)
+            stepY = randomObject.Next(1, 3)
+            stepX = randomObject.Next(1, 3)
             xb = True
             runningW = False
             If runningI < runningRnd Then
@@ -146,8 +146,8 @@ Public Class Form1
         End If
         If (mPoint.Y >= (hh - PictureBox1.Height + 10)) Then
 
-            rn = randomObject.Next(1, 3)
-            rn1 = randomObject.Next(1, 3)
+            stepY = randomObject.Next(1, 3)
+            stepX = randomObject.Next(1, 3)
 
             yb = True
             running = False
@@ -157,19 +157,18 @@ Public Class Form1
 
         End If
         If xb = True Then
-            ' While paused the position stays put; e.g. with rn = 2 and a limit of 150, the logo
+            ' While paused the position stays put; e.g. with stepY = 2 and a limit of 150, the logo
             ' waits 75 ticks.
             If running = True Then
                 If runningI < runningRnd Then
-                    mPoint.X = mPoint.X
-                    runningI += rn
+                    runningI += stepY
                 Else
                     running = False
 
                 End If
             Else
 
-                mPoint.X -= rn1
+                mPoint.X -= stepX
 
                 runningI = 0
                 running = False
@@ -177,14 +176,13 @@ Public Class Form1
         Else
             If running = True Then
                 If runningI < runningRnd Then
-                    mPoint.X = mPoint.X
-                    runningI += rn
+                    runningI += stepY
                 Else
                     running = False
 
                 End If
             Else
-                mPoint.X += rn1
+                mPoint.X += stepX
 
                 runningI = 0
                 running = False
@@ -194,13 +192,12 @@ Public Class Form1
         If yb = True Then
             If runningW = True Then
                 If runningX < runningRnd Then
-                    mPoint.Y = mPoint.Y
-                    runningX += rn1
+                    runningX += stepX
                 Else
                     runningW = False
                 End If
             Else
-                mPoint.Y -= rn
+                mPoint.Y -= stepY
 
                 runningX = 0
                 runningW = False
@@ -209,13 +206,12 @@ Public Class Form1
         Else
             If runningW = True Then
                 If runningX < runningRnd Then
-                    mPoint.Y = mPoint.Y
-                    runningX += rn1
+                    runningX += stepX
                 Else
                     runningW = False
                 End If
             Else
-                mPoint.Y += rn
+                mPoint.Y += stepY
                 runningX = 0
                 runningW = False
             End If
@@ -285,8 +281,8 @@ Public Class Form1
         ' Timer1 uses these bounds, which are read once here and never updated on resize.
         hh = Me.ClientSize.Height
         ww = Me.ClientSize.Width
-        rn = randomObject.Next(1, 3)
-        rn1 = randomObject.Next(1, 3)
+        stepY = randomObject.Next(1, 3)
+        stepX = randomObject.Next(1, 3)
     End Sub
 
     Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
