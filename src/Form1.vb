@@ -41,15 +41,15 @@ Public Class Form1
     Dim color2 As System.Drawing.Color
 
     Private Function GetColor()
-        Dim num As Integer
-        Dim num2 As Integer
-        Dim num3 As Integer
+        Dim red As Integer
+        Dim green As Integer
+        Dim blue As Integer
 
         ' Each channel is 0 to 254 and the colour is opaque.
-        num = randomObject.Next(0, 255)
-        num2 = randomObject.Next(0, 255)
-        num3 = randomObject.Next(0, 255)
-        GetColor = System.Drawing.Color.FromArgb(num, num2, num3)
+        red = randomObject.Next(0, 255)
+        green = randomObject.Next(0, 255)
+        blue = randomObject.Next(0, 255)
+        GetColor = System.Drawing.Color.FromArgb(red, green, blue)
 
     End Function
 
@@ -102,10 +102,8 @@ Public Class Form1
         ' Setting BackColor invalidates the form, so a gradient drawn now would be erased by that
         ' repaint; Timer3 draws it 50 ms later instead.
         Timer3.Enabled = True
-        Dim aa As Integer
         ' The next change comes after 100,000 to 199,999 ms, about 100 to 200 seconds.
-        aa = randomObject.Next(100000, 200000)
-        Timer2.Interval = aa
+        Timer2.Interval = randomObject.Next(100000, 200000)
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -262,13 +260,13 @@ Public Class Form1
         'Get a reference to the currently executing assembly    
         a = System.Reflection.Assembly.GetEntryAssembly
         'Get the name of the assembly    
-        s = a.GetName.Name.ToString
+        s = a.GetName.Name
         'Set the application title bar to the assembly name    
         Me.Text = s
         'Get the assembly's actual manifest stream    
         ms = a.GetManifestResourceStream(s & ".Ixveren_Logo2.gif")
         'If we're able to load it (or not)    
-        If ms Is Nothing = False Then
+        If ms IsNot Nothing Then
             ' we load it as a new bitmap    
             bm = New System.Drawing.Bitmap(ms)
             ' Set the image control to the new bitmap    
@@ -348,7 +346,7 @@ Public Class Form1
     Private Sub Form1_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub Form2_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
 
     End Sub
 
