@@ -97,7 +97,7 @@ Module Module1
         SetWindowLong(frm.Handle.ToInt32, GWL_HWNDPARENT, hwndPreviewParent)
         ' SWP_NOZORDER makes the insert-after handle ignored, and SWP_NOACTIVATE keeps the
         ' settings dialog active.
-        SetWindowPos(frm.Handle.ToInt32, 0, rctParentRect.left, 0, _
+        SetWindowPos(frm.Handle.ToInt32, HWND_TOP, rctParentRect.left, 0, _
         rctParentRect.right, rctParentRect.bottom, SWP_NOZORDER Or _
         SWP_NOACTIVATE Or SWP_SHOWWINDOW)
 
